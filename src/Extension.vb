@@ -1,0 +1,73 @@
+Imports MilaLia.Core.Shared
+
+Public Class MyResources
+    Public Shared Function GetAppImage(app As AppItem) As Bitmap
+        If app = AppItem.Profissional Then
+            Return My.Resources.splash_profissional
+        ElseIf app = AppItem.Alunos Then
+            Return My.Resources.splash_alunos
+        ElseIf app = AppItem.ConsultaAlunos Then
+            Return My.Resources.ConsultaAlunos
+        ElseIf app = AppItem.PessoalCA Then
+            Return My.Resources.splash_pessoal
+        ElseIf app = AppItem.PessoalRH Then
+            Return My.Resources.splash_pessoalrh
+        ElseIf app = AppItem.CadernetaEscolar Then
+            Return My.Resources.CadernetaAluno
+        ElseIf app = AppItem.InovarSAse Then
+            Return My.Resources.splash_ase
+        ElseIf app = AppItem.InovarEfA Then
+            Return My.Resources.splash_efa
+        ElseIf app = AppItem.InovarFinanceModular Then
+            Return My.Resources.InovarFModulares
+        ElseIf app = AppItem.JFormacao Then
+            Return My.Resources.splash_fse
+        ElseIf app = AppItem.JCibe Then
+            Return My.Resources.InovarCIBE
+        ElseIf app = AppItem.Contabilidade Then
+            Return My.Resources.splash_contabilidade
+        ElseIf app = AppItem.Recorrente Then
+            Return My.Resources.splash_recorrente
+        ElseIf app = AppItem.Profij Then
+            Return My.Resources.InovarProfij
+        ElseIf app = AppItem.Correio Then
+            Return My.Resources.splash_correio
+        ElseIf app = AppItem.Inventario Then
+            Return My.Resources.splash_inventario
+        ElseIf app = AppItem.Consulta Then
+            Return My.Resources.splash_consulta
+        ElseIf app = AppItem.PAA Then
+            Return My.Resources.splash_paa
+        End If
+        Return Nothing
+    End Function
+End Class
+
+Public Module Extension
+    ''' <summary>
+    ''' Ex: Me.NotifyIcon1.ShowBallon("msg", 5)
+    ''' </summary>
+    ''' <param name="ntf"></param>
+    ''' <param name="txt"></param>
+    ''' <param name="timeOut"></param>
+    <System.Runtime.CompilerServices.Extension()>
+    Public Sub ShowBallon(ntf As NotifyIcon, txt As String, timeOut As Integer)
+        ntf.BalloonTipText = txt
+        ntf.ShowBalloonTip(timeOut * 1000)
+    End Sub
+
+    <System.Runtime.CompilerServices.Extension()>
+    Public Sub DisposeChildren(cntr As Control)
+        Try
+            For Each ctl As Control In cntr.Controls
+                If ctl.HasChildren Then
+                    ctl.DisposeChildren()
+                End If
+                ctl.Dispose()
+                ctl = Nothing
+            Next
+        Catch ex As Exception
+        End Try
+    End Sub
+
+End Module
