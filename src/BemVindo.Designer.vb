@@ -56,7 +56,7 @@ Partial Class BemVindo
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.BackgroundImage = Global.My.Resources.Resources.Galmelio
+        Me.BackgroundImage = Global.My.Resources.Resources.Inovar
         Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
         Me.Controls.Add(Me.lblImport)
         Me.Controls.Add(Me.lblSeguinte)

@@ -1,8 +1,8 @@
 Imports System.IO
 Imports System.Xml.Linq
-Imports MilaLia.Core
-Imports MilaLia.Core.Extensions
-Imports MilaLia.Core.Extensions.Collections
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
+Imports GalmelioMais.Core.Extensions.Collections
 Imports Services
 Imports Services.MyXML
 Imports Services.MyXML.Config
@@ -162,7 +162,7 @@ Public Class DetalhesAplicacao
         If _policy.CanBeTransferedForOkLicence() Then
             Dim escola = New Escola().Load()
             Dim candownloadlic As String = escola.NomeImpressao
-            If GetApp() = [Shared].AppItem.AppMac Then candownloadlic = escola.NomeImpressaoProfissional
+            If GetApp() = [Shared].AppItem.GalmelioProfissional Then candownloadlic = escola.NomeImpressaoProfissional
             lblLincenca.Text = candownloadlic
             lblLincenca.ForeColor = Color.Black
             btnLincenca.Visible = False

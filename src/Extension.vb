@@ -1,42 +1,42 @@
-Imports MilaLia.Core.Shared
+Imports GalmelioMais.Core.Shared
 
 Public Class MyResources
     Public Shared Function GetAppImage(app As AppItem) As Bitmap
-        If app = AppItem.Profissional Then
+        If app = AppItem.GalmelioProfissional Then
             Return My.Resources.splash_profissional
-        ElseIf app = AppItem.Alunos Then
+        ElseIf app = AppItem.GalmelioAlunos Then
             Return My.Resources.splash_alunos
         ElseIf app = AppItem.ConsultaAlunos Then
             Return My.Resources.ConsultaAlunos
-        ElseIf app = AppItem.PessoalCA Then
+        ElseIf app = AppItem.GalmelioPessoal Then
             Return My.Resources.splash_pessoal
-        ElseIf app = AppItem.PessoalRH Then
+        ElseIf app = AppItem.GalmelioPessoal_RH Then
             Return My.Resources.splash_pessoalrh
-        ElseIf app = AppItem.CadernetaEscolar Then
+        ElseIf app = AppItem.CadernetaAluno Then
             Return My.Resources.CadernetaAluno
-        ElseIf app = AppItem.InovarSAse Then
+        ElseIf app = AppItem.GalmelioASE Then
             Return My.Resources.splash_ase
-        ElseIf app = AppItem.InovarEfA Then
+        ElseIf app = AppItem.GalmelioEFA Then
             Return My.Resources.splash_efa
-        ElseIf app = AppItem.InovarFinanceModular Then
+        ElseIf app = AppItem.GalmelioFModulares Then
             Return My.Resources.InovarFModulares
-        ElseIf app = AppItem.JFormacao Then
+        ElseIf app = AppItem.GalmelioFSE Then
             Return My.Resources.splash_fse
-        ElseIf app = AppItem.JCibe Then
+        ElseIf app = AppItem.GalmelioCIBE Then
             Return My.Resources.InovarCIBE
-        ElseIf app = AppItem.Contabilidade Then
+        ElseIf app = AppItem.GalmelioContabilidade Then
             Return My.Resources.splash_contabilidade
-        ElseIf app = AppItem.Recorrente Then
+        ElseIf app = AppItem.GalmelioRecorrente Then
             Return My.Resources.splash_recorrente
-        ElseIf app = AppItem.Profij Then
+        ElseIf app = AppItem.GalmelioProfij Then
             Return My.Resources.InovarProfij
-        ElseIf app = AppItem.Correio Then
+        ElseIf app = AppItem.GalmelioCorreio Then
             Return My.Resources.splash_correio
-        ElseIf app = AppItem.Inventario Then
+        ElseIf app = AppItem.GalmelioInventario Then
             Return My.Resources.splash_inventario
-        ElseIf app = AppItem.Consulta Then
+        ElseIf app = AppItem.ConsultaAlunos_v2 Then
             Return My.Resources.splash_consulta
-        ElseIf app = AppItem.PAA Then
+        ElseIf app = AppItem.GalmelioPAA Then
             Return My.Resources.splash_paa
         End If
         Return Nothing

@@ -36,7 +36,7 @@ Public Class Inicial
     Private Sub CleanBadDemoAlunos()
         Try
 
-            Dim con = MSSQL.ConnectionString.GetToAppItem()(AppItem.Galmelio)
+            Dim con = MSSQL.ConnectionString.GetToAppItem()(AppItem.GalmelioAlunos)
 
             Dim dtLicencas = SQL.Q(con, "select * from D_LicencaWeb")
 
@@ -229,7 +229,7 @@ Public Class Inicial
 
     Private Sub AddControl(cntr As Control)
 
-        DisposeChildren(pnl)
+        pnl.DisposeChildren()
 
         pnl.Controls.Clear()
         pnl.Controls.Add(cntr)

@@ -1,5 +1,5 @@
-Imports MilaLia.Core
-Imports MilaLia.Core.Extensions
+Imports GalmelioMais.Core
+Imports GalmelioMais.Core.Extensions
 
 Public Class MenuCopiasSeguranca
     Private VM As MenuCopiasSegurancaVM

@@ -97,4 +97,13 @@ Public Class Utils
     Public Shared Function GetPartVersion(version As Integer) As String
         Return version.ToString.PadLeft(3, "0"c)
     End Function
+
+    ''' <summary>
+    ''' A dotted version as one number: each part padded to three digits, so "1.2.3" gives 1002003.
+    ''' A blank text gives 0.
+    ''' </summary>
+    Public Shared Function GetVersion(version As String) As Long
+        If String.IsNullOrWhiteSpace(version) Then Return 0
+        Return CLng(String.Join("", version.Trim.Split("."c).Select(Function(part) GetPartVersion(CInt(part)))))
+    End Function
 End Class

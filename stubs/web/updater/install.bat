@@ -1,0 +1,1 @@
+Placeholder for install.bat, served by the update server stand-in.
