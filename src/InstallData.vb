@@ -117,7 +117,7 @@ Partial Class InstallData
     Private Sub btnUpdatePath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdatePath.Click
         FolderBrowserDialog1.Description = "Indique a pasta onde vão ser guardados os ficheiros das novas versões." & ControlChars.NewLine & "Garanta que a pasta tem permissões de escrita."
         If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
-            txtPathUpdates.Text = FolderBrowserDialog1.SelectedPath & "\"
+            txtPathUpdates.Text = FolderBrowserDialog1.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
 
@@ -167,7 +167,7 @@ Partial Class InstallData
 
             Dim success As Boolean = True
             If _install Then
-                Utils.Loading("Instalação", "A concluir instalação (1/4)", 4)
+                Utils.Loading("Instalação", "A concluir instalação (1/4)", 3)
                 SaveXML()
                 Services.Instance.SetName(txtServico.Text)
             Else

@@ -83,12 +83,12 @@ Public Class JConfImpExp
             ' RenameFile takes only the new name, not a path.
             If IO.File.Exists(Services.C.Config.ConfPath) Then _
                 My.Computer.FileSystem.RenameFile( _
-                    Services.C.Config.ConfPath, Split(fica, "\").Last)
+                    Services.C.Config.ConfPath, IO.Path.GetFileName(fica))
         End If
         ' A target that is not an existing file is treated as a folder. On import, ConfPath was
         ' just renamed away, and it already holds ".xml", so it stays unchanged.
         If Not IO.File.Exists(txtPara.Text) Then _
-            txtPara.Text &= If(txtPara.Text.Contains(".xml"), "", "\configs.xml")
+            txtPara.Text &= If(txtPara.Text.Contains(".xml"), "", IO.Path.DirectorySeparatorChar & "configs.xml")
 
         IO.File.Copy(txtDe.Text, txtPara.Text, True)
 

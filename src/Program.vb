@@ -69,6 +69,7 @@ Friend Module EntryPoint
 
                     Dim lancamento As New Install
                     Dim result As DialogResult = lancamento.ShowDialog()
+                    If Application.OpenForms.OfType(Of Inicial)().Any() Then Application.Run(Application.OpenForms.OfType(Of Inicial)().First())
                 Else
                     Dim lancamento As New Inicial()
                     Dim result As DialogResult = lancamento.ShowDialog()

@@ -93,6 +93,13 @@ Friend Module Harness
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
     End Function
 
+    Private ReadOnly pending As New List(Of Tuple(Of Func(Of Boolean), Action))
+
+    ''' <summary>Within RunUi: runs action at the first tick when condition holds, e.g. once a dialog has closed.</summary>
+    Friend Sub AwaitThen(condition As Func(Of Boolean), action As Action)
+        pending.Add(Tuple.Create(condition, action))
+    End Sub
+
     ''' <summary>
     ''' The test host has no entry assembly, where My.Application.Info looks: this UI thread's
     ''' My.Application is given the updater's, as running InovarUpdater.exe gives it.
@@ -110,26 +117,45 @@ Friend Module Harness
     ''' every message box and the title of every other window, in order.
     ''' </summary>
     Friend Function RunUi(work As Action, Optional onForm As Action(Of Form) = Nothing) As List(Of String)
+        pending.Clear()
         Dim seen As New List(Of String)
         Dim failure As Exception = Nothing
         Dim t As New Threading.Thread(
             Sub()
                 GiveProgramInfo()
                 Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
-                Dim timer As New Timer With {.Interval = 100}
-                AddHandler timer.Tick,
-                    Sub()
-                        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso Not handled.Contains(x)).ToList()
-                            handled.Add(f)
-                            seen.Add(TextOf(f))
-                            Try
-                                If onForm IsNot Nothing Then onForm(f)
-                                If f.GetType().Name = "MessageBoxForm" AndAlso Not f.IsDisposed AndAlso f.Visible Then All(f).OfType(Of Button)().First().PerformClick()
-                            Catch ex As Exception
-                                failure = ex
-                            End Try
-                        Next
-                    End Sub
+                Dim timer As Timer = Nothing
+                Dim tick As EventHandler = Nothing
+                ' A timer is busy while its Tick runs, so each tick hands on to a new timer: a
+                ' message box opened by onForm is then still answered.
+                tick = Sub()
+                           timer.Stop()
+                           timer = New Timer With {.Interval = 100}
+                           AddHandler timer.Tick, tick
+                           timer.Start()
+                           ' A dialog's form is used again when it reopens: hidden, it is answered anew.
+                           handled.RemoveWhere(Function(x) Not x.Visible)
+                           For Each p In pending.Where(Function(x) x.Item1.Invoke()).ToList()
+                               pending.Remove(p)
+                               Try
+                                   p.Item2.Invoke()
+                               Catch ex As Exception
+                                   failure = ex
+                               End Try
+                           Next
+                           For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso Not handled.Contains(x)).ToList()
+                               handled.Add(f)
+                               seen.Add(TextOf(f))
+                               Try
+                                   If onForm IsNot Nothing Then onForm(f)
+                                   If f.GetType().Name = "MessageBoxForm" AndAlso Not f.IsDisposed AndAlso f.Visible Then All(f).OfType(Of Button)().First().PerformClick()
+                               Catch ex As Exception
+                                   failure = ex
+                               End Try
+                           Next
+                       End Sub
+                timer = New Timer With {.Interval = 100}
+                AddHandler timer.Tick, tick
                 timer.Start()
                 Try
                     work()
@@ -140,7 +166,10 @@ Friend Module Harness
             End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.Start()
-        If Not t.Join(120000) Then Throw New TimeoutException("A window was left waiting: " & String.Join(" | ", seen))
+        If Not t.Join(120000) Then
+            t.Abort()
+            Throw New TimeoutException("A window was left waiting: " & String.Join(" | ", seen))
+        End If
         If failure IsNot Nothing Then Throw New Exception("Failed after: " & String.Join(" | ", seen), failure)
         Return seen
     End Function
