@@ -113,7 +113,7 @@ Friend Module Harness
 
     ''' <summary>
     ''' Runs work on a UI thread. Each window that opens meanwhile is handed once to onForm, which
-    ''' answers it; a message box it leaves is answered with its first button. Gives the text of
+    ''' answers it; a message box it leaves is answered No, or with its only button. Gives the text of
     ''' every message box and the title of every other window, in order.
     ''' </summary>
     Friend Function RunUi(work As Action, Optional onForm As Action(Of Form) = Nothing) As List(Of String)
@@ -148,7 +148,7 @@ Friend Module Harness
                                seen.Add(TextOf(f))
                                Try
                                    If onForm IsNot Nothing Then onForm(f)
-                                   If f.GetType().Name = "MessageBoxForm" AndAlso Not f.IsDisposed AndAlso f.Visible Then All(f).OfType(Of Button)().First().PerformClick()
+                                   If f.GetType().Name = "MessageBoxForm" AndAlso Not f.IsDisposed AndAlso f.Visible Then All(f).OfType(Of Button)().OrderBy(Function(x) x.Text <> "No").First().PerformClick()
                                Catch ex As Exception
                                    failure = ex
                                End Try
