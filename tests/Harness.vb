@@ -151,6 +151,8 @@ Friend Module Harness
                                    If f.GetType().Name = "MessageBoxForm" AndAlso Not f.IsDisposed AndAlso f.Visible Then All(f).OfType(Of Button)().OrderBy(Function(x) x.Text <> "No").First().PerformClick()
                                Catch ex As Exception
                                    failure = ex
+                                   ' The window is ended, so that the failure is reported at once.
+                                   If TypeOf f Is Inicial Then CloseMain(CType(f, Inicial)) Else f.Close()
                                End Try
                            Next
                        End Sub
@@ -168,7 +170,7 @@ Friend Module Harness
         t.Start()
         If Not t.Join(120000) Then
             t.Abort()
-            Throw New TimeoutException("A window was left waiting: " & String.Join(" | ", seen))
+            Throw New TimeoutException("A window was left waiting: " & String.Join(" | ", seen), failure)
         End If
         If failure IsNot Nothing Then Throw New Exception("Failed after: " & String.Join(" | ", seen), failure)
         Return seen
