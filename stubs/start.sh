@@ -9,6 +9,6 @@ sh stubs/setup.sh
 mono stubs/WebServer/bin/Release/net48/WebServer.exe 8085 build/server.log stubs/web build/site &
 server=$!
 trap 'kill $server' EXIT
-export PATH="$PWD/stubs/bin:$PATH" SC_SERVICES_FILE="$PWD/build/services.txt"
+export PATH="$PWD/stubs/path:$PATH" SC_SERVICES_FILE="$PWD/build/services.txt"
 cd src/bin/Release/net48
 if [ -n "$DISPLAY" ]; then mono InovarUpdater.exe "$@"; else xvfb-run -a mono InovarUpdater.exe "$@"; fi

@@ -39,7 +39,7 @@ Friend Module Harness
         File.Copy(Path.Combine(Root, "build", "apps", "GalmelioAlunos", "Web.config"), Path.Combine(StandInApp, "Web.config"))
         File.Copy(Path.Combine(Root, "build", "apps", "GalmelioAlunos", "bin", "GalmelioAlunos.dll"), Path.Combine(StandInApp, "bin", "GalmelioAlunos.dll"))
         SetAppSetting("HostedByGalmelio", "false")
-        Environment.SetEnvironmentVariable("PATH", Path.Combine(Root, "stubs", "bin") & ":" & Environment.GetEnvironmentVariable("PATH").Replace(Path.Combine(Root, "stubs", "bin") & ":", ""))
+        Environment.SetEnvironmentVariable("PATH", Path.Combine(Root, "stubs", "path") & ":" & Environment.GetEnvironmentVariable("PATH").Replace(Path.Combine(Root, "stubs", "path") & ":", ""))
         Environment.SetEnvironmentVariable("SC_SERVICES_FILE", Path.Combine(AppDir, "services.txt"))
         If _server IsNot Nothing Then _server.Stop()
         _server = Nothing
