@@ -3,10 +3,6 @@ Imports Services.MSSQL
 ''' <summary>The database backups screen and the backups on SQL Server, which here run to their error paths.</summary>
 Public Class DatabaseTests
 
-    Private Shared Function Named(c As Control, name As String) As Control
-        Return All(c).First(Function(x) x.Name = name)
-    End Function
-
     ''' <summary>Opens Opções → Bases de Dados in the main window and runs scenario on the screen.</summary>
     Private Shared Function OnScreen(scenario As Action(Of MenuCopiasSeguranca)) As List(Of String)
         Return SettingsTests.OnMain(Sub(f)

@@ -89,6 +89,11 @@ Friend Module Harness
         f.Close()
     End Sub
 
+    ''' <summary>The control (at any depth) with this name.</summary>
+    Friend Function Named(c As Control, name As String) As Control
+        Return All(c).First(Function(x) x.Name = name)
+    End Function
+
     Friend Function All(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
     End Function

@@ -1,10 +1,6 @@
 ''' <summary>The applications panel (MenuInicio and DetalhesAplicacao) and the updater's own update.</summary>
 Public Class PanelTests
 
-    Private Shared Function Named(c As Control, name As String) As Control
-        Return All(c).First(Function(x) x.Name = name)
-    End Function
-
     ''' <summary>Opens the main window on the stand-in app, runs scenario on its panel, gives the messages.</summary>
     Private Shared Function OnPanel(scenario As Action(Of Inicial, DetalhesAplicacao), Optional onOther As Action(Of Form) = Nothing) As List(Of String)
         Return SettingsTests.OnMain(Sub(f) scenario(f, All(f).OfType(Of DetalhesAplicacao)().Single()), onOther)
