@@ -62,6 +62,16 @@ Namespace Services
             Public ReadOnly Property KOLicenceReason As String = ""
             Public ReadOnly Property LicenseWebStatus As String = ""
 
+            Private _web As MyXML.WebVersion
+
+            ''' <summary>The application's manifest on the update server, fetched once for both rules.</summary>
+            Private ReadOnly Property Web As MyXML.WebVersion
+                Get
+                    If _web Is Nothing Then _web = MyXML.Web.Load(_app)
+                    Return _web
+                End Get
+            End Property
+
             Private ReadOnly Property MainFile As String
                 Get
                     Return AppManifest.Get(_app, _path).App.MainFile
@@ -71,12 +81,12 @@ Namespace Services
             ''' <summary>The server has a version above the installed main file's.</summary>
             Public Function CanBeTransferedForOlderVersionInstalled() As Boolean
                 Dim local = If(IO.File.Exists(MainFile), FileVersionInfo.GetVersionInfo(MainFile).FileVersion, "")
-                Return Global.Utils.GetVersion(MyXML.Web.Load(_app).Assembly) > Global.Utils.GetVersion(local)
+                Return Global.Utils.GetVersion(Web.Assembly) > Global.Utils.GetVersion(local)
             End Function
 
             ''' <summary>A first install: the server has a package and the folder holds fewer than 10 files.</summary>
             Public Function CanBeTransferedForLowNumberOfFiles() As Boolean
-                If MyXML.Web.Load(_app).File = "" Then Return False
+                If Web.File = "" Then Return False
                 If Not IO.Directory.Exists(_path) Then Return True
                 Return IO.Directory.GetFiles(_path, "*", IO.SearchOption.AllDirectories).Length < FIRST_INSTALL_FILES
             End Function
