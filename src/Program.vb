@@ -72,7 +72,7 @@ Friend Module EntryPoint
                     If Application.OpenForms.OfType(Of Inicial)().Any() Then Application.Run(Application.OpenForms.OfType(Of Inicial)().First())
                 Else
                     Dim lancamento As New Inicial()
-                    Dim result As DialogResult = lancamento.ShowDialog()
+                    Application.Run(lancamento)
                 End If
 
             End If

@@ -80,12 +80,17 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
-    ''' Closes the main window without its closing handler, which ends the whole process (End)
-    ''' and with it the test runner.
+    ''' Takes away the main window's closing handler, which ends the whole process (End) and with
+    ''' it the test runner.
     ''' </summary>
-    Friend Sub CloseMain(f As Inicial)
+    Friend Sub RemoveClosingHandler(f As Inicial)
         Dim handler = [Delegate].CreateDelegate(GetType(FormClosingEventHandler), f, "Inicial_FormClosing")
         GetType(Form).GetEvent("FormClosing").RemoveEventHandler(f, handler)
+    End Sub
+
+    ''' <summary>Closes the main window without its closing handler.</summary>
+    Friend Sub CloseMain(f As Inicial)
+        RemoveClosingHandler(f)
         f.Close()
     End Sub
 

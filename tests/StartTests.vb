@@ -50,4 +50,32 @@ Public Class StartTests
         Assert.NotEmpty(menus)
     End Sub
 
+    ''' <summary>The tray's double-click hides the main window; the start goes on, and the tray's Abrir shows it again.</summary>
+    <Fact>
+    Public Sub HiddenToTheTrayTheProgramStaysAndAbrirShowsTheWindowAgain()
+        Reset()
+        SaveConfig()
+        Dim hiddenAndRunning = False, shownAgain = False
+        RunUi(AddressOf EntryPoint.Main,
+              Sub(f)
+                  If f.Text = "Credenciais" Then Click(f, "Cancel")
+                  If TypeOf f Is Inicial Then
+                      Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                      ' Were the start to end, the window would be closed: without its handler, the test then fails, not the runner.
+                      RemoveClosingHandler(f)
+                      Dim tray = CType(GetType(Inicial).GetProperty("iconsystray", flags).GetValue(f), NotifyIcon)
+                      GetType(Inicial).GetMethod("iconsystray_DoubleClick", flags).Invoke(f, {tray, EventArgs.Empty})
+                      AwaitThen(Function() Not f.Visible,
+                                Sub()
+                                    hiddenAndRunning = True
+                                    tray.ContextMenuStrip.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = "Abrir").PerformClick()
+                                    shownAgain = f.Visible
+                                    f.Close()
+                                End Sub)
+                  End If
+              End Sub)
+        Assert.True(hiddenAndRunning, "the start ended when the main window was hidden")
+        Assert.True(shownAgain)
+    End Sub
+
 End Class
