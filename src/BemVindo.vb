@@ -18,6 +18,7 @@ Public Class BemVindo
         f._Importacao = True
         f._PopulateForm()
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
 

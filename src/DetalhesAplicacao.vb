@@ -214,6 +214,7 @@ Public Class DetalhesAplicacao
         If File.Exists(_pathtosavenewfile) Then File.Delete(_pathtosavenewfile)
 
         Loading("Nova versão '" & gbNomeApp.Text & "'", "A fazer download da nova versão", 1)
+        WarningASyncTasksAreRunnig()
         _Downloader = New WebFileDownloader()
         Dim url = _Downloader.GetURLRootFolder(_thisApp.GetName() & "/" & versionweb.File)
         _Downloader.Download(url, _pathtosavenewfile)
@@ -236,6 +237,7 @@ Public Class DetalhesAplicacao
         End If
 
         _wasupdated = True
+        CleanWarningAboutASyncTasks()
         RefreshStatus()
         Loading("Sucesso", True)
 
@@ -298,7 +300,7 @@ Public Class DetalhesAplicacao
     Private Sub _Downloader_AmountDownloadedChanged(iNewProgress As Long) Handles _Downloader.AmountDownloadedChanged
         Application.DoEvents()
 
-        Dim a = TimeValue(Now.ToShortTimeString)
+        Dim a = Now
         If _downloadedtime = Nothing Then _downloadedtime = a
         Dim d As Int64 = DateDiff(DateInterval.Second, _downloadedtime, a)
 

@@ -59,7 +59,8 @@ Public Module Extension
     <System.Runtime.CompilerServices.Extension()>
     Public Sub DisposeChildren(cntr As Control)
         Try
-            For Each ctl As Control In cntr.Controls
+            ' A copy, as each disposed child leaves cntr.Controls.
+            For Each ctl As Control In cntr.Controls.Cast(Of Control)().ToList()
                 If ctl.HasChildren Then
                     ctl.DisposeChildren()
                 End If

@@ -55,6 +55,7 @@ Public Class JConfImpExp
             Exit Sub
         End If
 
+        Dim fonte As Byte() = Nothing
         If imp Then
             Try
                 Dim ds = New Xml.XmlDocument
@@ -79,6 +80,9 @@ Public Class JConfImpExp
             ' For example, configs.xml gives configs.old.xml. Any earlier backup is deleted so the
             ' rename cannot collide.
             Dim fica = Replace(Services.C.Config.ConfPath, ".xml", ".old.xml")
+            ' The source is read first, as the moves below take it away when it is ConfPath or
+            ' its backup.
+            fonte = IO.File.ReadAllBytes(txtDe.Text)
             IO.File.Delete(fica)
             ' RenameFile takes only the new name, not a path.
             If IO.File.Exists(Services.C.Config.ConfPath) Then _
@@ -90,7 +94,7 @@ Public Class JConfImpExp
         If Not IO.File.Exists(txtPara.Text) Then _
             txtPara.Text &= If(txtPara.Text.Contains(".xml"), "", IO.Path.DirectorySeparatorChar & "configs.xml")
 
-        IO.File.Copy(txtDe.Text, txtPara.Text, True)
+        If imp Then IO.File.WriteAllBytes(txtPara.Text, fonte) Else IO.File.Copy(txtDe.Text, txtPara.Text, True)
 
         btnDe.Enabled = False
         btnPara.Enabled = False

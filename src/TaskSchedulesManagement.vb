@@ -92,7 +92,7 @@ Public Class TaskSchedulesManagement
     ''' Grava as tarefas de ambos os separadores: Urls e copia-sombra
     ''' </summary>
     Private Sub btnGravar_Click(sender As System.Object, e As System.EventArgs) Handles btnGravar.Click
-        GravarTarefasShadowCopy()
+        If Not GravarTarefasShadowCopy() Then Return
         GravarTarefasUrl()
         Close()
     End Sub
@@ -103,7 +103,7 @@ Public Class TaskSchedulesManagement
 
 #Region "Production & Consumption"
 
-    Private Sub GravarTarefasShadowCopy()
+    Private Function GravarTarefasShadowCopy() As Boolean
 
         Dim scheduleDictionary = New Dictionary(Of String, String)
 
@@ -115,12 +115,13 @@ Public Class TaskSchedulesManagement
             If taskType Is Nothing Then Continue For
             Dim fullyQualifiedName As String = taskType.FullName
 
-            Dim schedule As String = xRow.Cells(colHoras.Name).Value
-            ' One invalid schedule stops the whole grid save and nothing is persisted, yet the
-            ' click handler still saves the URLs and closes the window.
+            ' A cleared cell holds Nothing or DBNull, which gives "", an invalid schedule.
+            Dim schedule As String = Convert.ToString(xRow.Cells(colHoras.Name).Value)
+            ' One invalid schedule stops the whole save and nothing is persisted, so the window
+            ' stays open with the edits.
             If BadSchedule(schedule) Then
                 MyMsg.W("Escalonamento inválido: {0}.".FormatWith(fullyQualifiedName))
-                Exit Sub
+                Return False
             End If
 
             ' The key is the type's full name, so a repeated type keeps the last row's schedule.
@@ -129,8 +130,9 @@ Public Class TaskSchedulesManagement
         Next
 
         Dim s = New Services.TaskSchedulesFileDictionary().PersistDictionary(scheduleDictionary)
+        Return True
 
-    End Sub
+    End Function
 
     Private Sub GravarTarefasUrl()
 

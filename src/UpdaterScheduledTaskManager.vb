@@ -192,7 +192,7 @@ Friend Class UpdaterScheduledTaskManager
         logincred(0) = ""
         logincred(1) = ""
         Try
-            Dim b64text = IO.File.ReadAllText(credsFile)
+            Dim b64text = IO.File.ReadAllText(Services.C.Config.AppPath() & credsFile)
             Dim loginpasstext = DecryptWithDPAPI(b64text)
             Dim logincreds = loginpasstext.Split(New String() {vbNewLine}, StringSplitOptions.None)
             ' Lines alternate obfusker and a value, so the login is at index 1 and the password at
@@ -209,7 +209,8 @@ Friend Class UpdaterScheduledTaskManager
         ' This layout must match the indexes read in TryLoadCredentials.
         Dim plaintext = String.Join(vbNewLine, obfusker, login, obfusker, password, obfusker)
         Dim cipher = EncryptWithDPAPI(plaintext)
-        IO.File.WriteAllText(credsFile, cipher)
+        ' Beside the executable, whatever the current directory, as scheduled runs look there.
+        IO.File.WriteAllText(Services.C.Config.AppPath() & credsFile, cipher)
     End Sub
 
     Private Shared Function EncryptWithDPAPI(text As String) As String

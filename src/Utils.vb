@@ -51,6 +51,8 @@ Public Class Utils
         ' Working_SetItDone ends it.
         Dim tWorking As New System.Threading.Thread(New System.Threading.ParameterizedThreadStart(AddressOf Working_Start))
         tWorking.Start(estado)
+        ' Returns once the worker has tracked its dialog (or ended), so that a later call closes it.
+        System.Threading.SpinWait.SpinUntil(Function() System.Threading.Volatile.Read(jWorking) IsNot Nothing OrElse Not tWorking.IsAlive)
 
     End Sub
 
@@ -60,6 +62,8 @@ Public Class Utils
 
     Private Shared Sub Working_Start(args As Object)
         timer.Interval = 1000
+        ' The shared timer keeps a single handler across calls.
+        RemoveHandler timer.Tick, AddressOf Working_CheckIfDone
         AddHandler timer.Tick, AddressOf Working_CheckIfDone
         timer.Enabled = True
         jWorking = New JWorking(args.ToString)

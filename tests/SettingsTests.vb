@@ -90,6 +90,22 @@ Public Class SettingsTests
         Assert.Contains("Selecione um ficheiro válido.", seen)
         Assert.Equal(old, File.ReadAllText(Path.Combine(AppDir, "configs.old.xml")))
         Assert.Equal("Escola Importada", New Escola().Load().Nome)
+
+        ' The backup, then the configuration file itself, as the source.
+        Dim backup = Path.Combine(AppDir, "configs.old.xml"), imported = File.ReadAllText(Services.C.Config.ConfPath)
+        OnMain(Sub(f) Menu(f, "Ficheiro", "Configurações", "Importar"), Sub(f) ImportBadThenGood(f, backup, backup))
+        Assert.Equal({old, imported}, {File.ReadAllText(Services.C.Config.ConfPath), File.ReadAllText(backup)})
+        OnMain(Sub(f) Menu(f, "Ficheiro", "Configurações", "Importar"), Sub(f) ImportBadThenGood(f, Services.C.Config.ConfPath, Services.C.Config.ConfPath))
+        Assert.Equal({old, old}, {File.ReadAllText(Services.C.Config.ConfPath), File.ReadAllText(backup)})
+    End Sub
+
+    <Fact>
+    Public Sub ClearingAPanelDisposesEachOfItsControls()
+        Dim pnl As New Panel
+        Dim children As Control() = {New Label, New Label, New Label}
+        pnl.Controls.AddRange(children)
+        pnl.DisposeChildren()
+        Assert.All(children, Sub(c) Assert.True(c.IsDisposed))
     End Sub
 
     <Fact>

@@ -96,19 +96,27 @@ Public Class TaskTests
     End Sub
 
     <Fact>
-    Public Sub ABadScheduleSavesNoTaskHoursButTheUrlsAndAFailingTaskShowsItsError()
+    Public Sub ABadOrClearedScheduleSavesNothingAndKeepsTheWindowOpenAndAFailingTaskShowsItsError()
         Reset()
         SaveConfig()
         Directory.CreateDirectory(Path.Combine(StandInApp, "task.log"))
+        Dim openAfterBad As New List(Of Boolean)
         Dim seen = OnTasks(Sub(ts)
                                ts.dgvTasks_CellContentClick(ts.dgvTasks, New DataGridViewCellEventArgs(0, 0))
-                               ts.dgvTasks.Rows(0).Cells(2).Value = "8;x"
                                ts.txtUrls.Text = "https://escola.pt/b"
+                               ' On .NET a cell that the user clears holds DBNull.
+                               For Each bad In {"8;x", CObj(DBNull.Value)}
+                                   ts.dgvTasks.Rows(0).Cells(2).Value = bad
+                                   Click(ts.btnGravar)
+                                   openAfterBad.Add(ts.Visible AndAlso Services.TaskUrlsFile.Load().Count = 0)
+                               Next
+                               ts.dgvTasks.Rows(0).Cells(2).Value = "9"
                                Click(ts.btnGravar)
                            End Sub)
         Assert.Contains(seen, Function(x) x.StartsWith("Erro ao executar a tarefa 'Registo de linha'."))
-        Assert.Contains("Escalonamento inválido: SchoolApp.LinhaTask.", seen)
-        Assert.Empty(New Services.TaskSchedulesFileDictionary().LoadDictionary())
+        Assert.Equal(2, seen.Where(Function(x) x = "Escalonamento inválido: SchoolApp.LinhaTask.").Count())
+        Assert.Equal({True, True}, openAfterBad)
+        Assert.Equal("9", New Services.TaskSchedulesFileDictionary().LoadDictionary()("SchoolApp.LinhaTask"))
         Assert.Equal({"https://escola.pt/b"}, Services.TaskUrlsFile.Load())
     End Sub
 
