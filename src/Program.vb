@@ -25,7 +25,7 @@ Friend Module EntryPoint
 
         '' Enable TLS protocols
         Try
-            ServicePointManager.SecurityProtocol = CType(12288, SecurityProtocolType) Or CType(3072, SecurityProtocolType) Or CType(768, SecurityProtocolType) Or CType(192, SecurityProtocolType) Or CType(48, SecurityProtocolType)
+            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls13 Or SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
         Catch
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 _
                                                  Or SecurityProtocolType.Tls _
@@ -132,31 +132,31 @@ Friend Module EntryPoint
     End Function
 
     Private Sub RunInSingleLine(
-        ByVal a As Action)
+        ByVal action As Action)
 
-        Dim flag As [Boolean] = False
+        Dim acquired As Boolean = False
 
         Using mtx As New Mutex(False, MUTEX_NAME)
 
             Try
 
-                For i As Integer = 1 To MUTEX_MAX_TRIES Step 1
-                    flag = mtx.WaitOne(MUTEX_WAIT_TIME_MS)
-                    If flag Then
+                For i As Integer = 1 To MUTEX_MAX_TRIES
+                    acquired = mtx.WaitOne(MUTEX_WAIT_TIME_MS)
+                    If acquired Then
                         Exit For
                     End If
                 Next
 
             Catch ex As AbandonedMutexException
-                flag = True
+                acquired = True
             End Try
 
-            If Not flag Then
+            If Not acquired Then
                 Return
             End If
 
             Try
-                a.Invoke()
+                action.Invoke()
             Finally
                 mtx.ReleaseMutex()
             End Try
