@@ -9,7 +9,7 @@ Imports Services.MyXML
 
 Public Class Inicial
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Inicial_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Cursor = Cursors.WaitCursor
         Dim v = My.Application.Info.Version

@@ -129,7 +129,7 @@ Public Class TaskSchedulesManagement
 
         Next
 
-        Dim s = New Services.TaskSchedulesFileDictionary().PersistDictionary(scheduleDictionary)
+        Call New Services.TaskSchedulesFileDictionary().PersistDictionary(scheduleDictionary)
         Return True
 
     End Function
