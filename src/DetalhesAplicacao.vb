@@ -56,8 +56,8 @@ Public Class DetalhesAplicacao
             Return
         End If
 
-        Dim d = MyResources.GetAppImage(app)
-        If Not d Is Nothing Then pbApp.Image = d
+        Dim image = MyResources.GetAppImage(app)
+        If Not image Is Nothing Then pbApp.Image = image
 
         If _hasTasksWorking.Try(app, False) Then WarningASyncTasksAreRunnig()
         Try
@@ -300,13 +300,13 @@ Public Class DetalhesAplicacao
     Private Sub _Downloader_AmountDownloadedChanged(iNewProgress As Long) Handles _Downloader.AmountDownloadedChanged
         Application.DoEvents()
 
-        Dim a = Now
-        If _downloadedtime = Nothing Then _downloadedtime = a
-        Dim d As Int64 = DateDiff(DateInterval.Second, _downloadedtime, a)
+        Dim moment = Now
+        If _downloadedtime = Nothing Then _downloadedtime = moment
+        Dim seconds As Int64 = DateDiff(DateInterval.Second, _downloadedtime, moment)
 
-        If d > 0 Then
-            _vel = (iNewProgress - _downloadedsize) / d
-            _downloadedtime = a
+        If seconds > 0 Then
+            _vel = (iNewProgress - _downloadedsize) / seconds
+            _downloadedtime = moment
             _downloadedsize = iNewProgress
         End If
 

@@ -37,7 +37,7 @@ Partial Class InstallData
                     Function(x) Not x.IsIn([Shared].AppItem.Inject))
 
 
-        Dim min As Integer
+        Dim rows As Integer
         For Each item As [Shared].AppItem In all
             Dim caminho As New CaminhoAplicacao()
             caminho.App = item
@@ -45,9 +45,9 @@ Partial Class InstallData
         Next
         ' Half the app count, rounded away from zero, sets the container height: 5 apps give 3, so
         ' 3 * 225 = 675 pixels.
-        min = CInt(Math.Round(all.Count() / 2, 0, MidpointRounding.AwayFromZero))
+        rows = CInt(Math.Round(all.Count() / 2, 0, MidpointRounding.AwayFromZero))
 
-        pnlContainer.Height = (min * 225)
+        pnlContainer.Height = (rows * 225)
     End Sub
     Private _s As Services.Service
     Private _multiService As Boolean = False

@@ -38,7 +38,7 @@ Public Class MenuCopiasSeguranca
         Dim ok As Boolean = True
         ' Blank user and password skip the test, so empty share credentials can always be saved.
         If Me.txtUserBAK.Text.Trim <> "" OrElse Me.txtPassBAK.Text.Trim <> "" Then
-            ok = CanAccessToUDP()
+            ok = CanAccessToUNC()
         End If
         If ok Then
             VM.SetNetworkData(Me.txtDominioBAK.Text, Me.txtUserBAK.Text, Me.txtPassBAK.Text)
@@ -52,12 +52,12 @@ Public Class MenuCopiasSeguranca
     Private Sub btnTestBAK_Click(sender As Object, e As EventArgs) Handles btnTestBAK.Click
         Me.Cursor = Cursors.WaitCursor
         Me.btnTestBAK.Enabled = False
-        If CanAccessToUDP() Then MyMsg.W("Credênciais válidas.") Else MyMsg.W(VM.Exception)
+        If CanAccessToUNC() Then MyMsg.W("Credênciais válidas.") Else MyMsg.W(VM.Exception)
         Me.btnTestBAK.Enabled = True
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Function CanAccessToUDP() As Boolean
+    Private Function CanAccessToUNC() As Boolean
         Return VM.CanAccessTo(Me.txtDominioBAK.Text, Me.txtUserBAK.Text, Me.txtPassBAK.Text)
     End Function
 

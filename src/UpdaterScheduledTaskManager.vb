@@ -76,9 +76,9 @@ Friend Class UpdaterScheduledTaskManager
     End Function
 
     Private Shared Function CurrentUserIsAdministrator() As Boolean
-        Dim ap As System.Security.Principal.WindowsIdentity = System.Security.Principal.WindowsIdentity.GetCurrent()
-        Dim app As System.Security.Principal.WindowsPrincipal = New System.Security.Principal.WindowsPrincipal(ap)
-        Return app.IsInRole(System.Security.Principal.WindowsBuiltInRole.Administrator)
+        Dim identity As System.Security.Principal.WindowsIdentity = System.Security.Principal.WindowsIdentity.GetCurrent()
+        Dim principal As System.Security.Principal.WindowsPrincipal = New System.Security.Principal.WindowsPrincipal(identity)
+        Return principal.IsInRole(System.Security.Principal.WindowsBuiltInRole.Administrator)
     End Function
 
     ''' <summary>
