@@ -7,15 +7,15 @@ Public Class CaminhoAplicacao
     Inherits UserControl
 
     Private ReadOnly gbApp As New GroupBox With {.Dock = DockStyle.Fill}
-    Private ReadOnly txtPath As New TextBox With {.Location = New Point(10, 30), .Width = 330}
-    Private WithEvents btnPath As New Button With {.Location = New Point(345, 28), .Size = New Size(40, 24), .Text = "..."}
-    Private ReadOnly lblAviso As New Label With {.Location = New Point(10, 60), .Size = New Size(375, 40), .ForeColor = Color.Red}
+    Private ReadOnly txtPath As New TextBox With {.Location = New Point(10, 30), .Width = 240}
+    Private WithEvents btnPath As New Button With {.Location = New Point(255, 28), .Size = New Size(40, 24), .Text = "..."}
+    Private ReadOnly lblAviso As New Label With {.Location = New Point(10, 60), .Size = New Size(285, 40), .ForeColor = Color.Red}
     Private ReadOnly FolderBrowserDialog1 As New FolderBrowserDialog
     Private _app As GalmelioMais.Core.Shared.AppItem
     Private _loadedPath As String = ""
 
     Public Sub New()
-        Size = New Size(399, 219)
+        Size = New Size(305, 219)
         gbApp.Controls.AddRange({txtPath, btnPath, lblAviso})
         Controls.Add(gbApp)
     End Sub

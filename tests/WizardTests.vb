@@ -24,6 +24,7 @@ Public Class WizardTests
                     Click(f, "Seguinte >>")
                     SchoolData(All(f).OfType(Of DadosEscola)().Single(), "Escola Secundária Teste", "501234567")
                     Dim data = All(f).OfType(Of InstallData)().Single()
+                    Assert.All(data.GetAppsContainer(), Sub(c) Assert.True(c.Bottom <= c.Parent.Height, c.App.ToString()))
                     data.cmbUpdates.SelectedValue = 2
                     data.cmbDias.SelectedValue = 3
                     data.cmbHoras.SelectedValue = 14
